@@ -1,0 +1,188 @@
+Public Class Form1
+    Public Fun_Index As Integer = 0
+    Public _RightFlag As Integer
+    Private offset As Point
+    'Login.vb中的变量
+    Private jm = New AppRole.Jiami
+    Private logname As String = jm.Encrypt(AppRole.Login.lname, "YOUR_ENCRYPTION_KEY")
+    Private pwd As String = jm.Encrypt(AppRole.Login.lpwd, "YOUR_ENCRYPTION_KEY")
+    Private pid As String = AppRole.RoleConfig.Pid
+    Private urlPL As String = "http://www.softvendor.example/does.aspx?mode=" + logname + "&key=" + pwd + "&returnurl=" + jm.Encrypt("Application/AppStore.aspx?pid=" + pid + "#comment", "YOUR_ENCRYPTION_KEY")
+    Private urlSX As String = "http://www.softvendor.example/does.aspx?mode=" + logname + "&key=" + pwd + "&returnurl=" + jm.Encrypt("Mail/FanKui.aspx", "YOUR_ENCRYPTION_KEY")
+    Private urlYQ As String = "http://www.softvendor.example/does.aspx?mode=" + logname + "&key=" + pwd + "&returnurl=" + jm.Encrypt("Mail/Invite.aspx?pid=" + pid, "YOUR_ENCRYPTION_KEY")
+    Private urlJL As String = "http://chatserver.comm100.cn/ChatWindow.aspx?siteId=YOUR_SITE_ID&planId=YOUR_PLAN_ID&partnerId=-1&visitType=1&byHref=1"
+    Private urlSina As String = "http://weibo.com/softvendorfamily"
+    Private urlQQ As String = "http://t.qq.com/softvendortech"
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Width = Me.BackgroundImage.Width : Me.Height = Me.BackgroundImage.Height
+        Btn3.Enabled = True : Btn3.BackgroundImage = My.Resources.yuanlin_btn03
+        Btn4.Enabled = True : Btn4.BackgroundImage = My.Resources.yuanlin_btn04
+        Btn5.Enabled = True : Btn5.BackgroundImage = My.Resources.yuanlin_btn05
+    End Sub
+
+    '鼠标事件
+    Private Sub Form1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, Label1.MouseMove
+        If e.Button = Windows.Forms.MouseButtons.Left Then
+            Dim mous As Point = Control.MousePosition
+            Dim frmSize As Point = New Point(mous.X - offset.X, mous.Y - offset.Y)
+            Me.Location = frmSize
+        End If
+    End Sub
+    Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown
+        Me.offset = New Point(e.X, e.Y)
+    End Sub
+    '关闭窗体
+    Private Sub LinkLabel7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel7.Click
+        Me.Fun_Index = 0
+        Me.Close()
+    End Sub
+    Private Sub LinkLabel7_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabel7.MouseHover
+        LinkLabel7.Image = My.Resources.login_closed_hov
+    End Sub
+    Private Sub LinkLabel7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles LinkLabel7.MouseLeave
+        LinkLabel7.Image = My.Resources.login_closed
+    End Sub
+    '图片提示窗
+    Private Sub Btn1_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn1.MouseHover
+        ToolTip1.Show("在指定的长度和宽度范围内随机布置种子的块图素", Btn1)
+    End Sub
+    Private Sub Btn2_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn2.MouseHover
+        ToolTip1.Show("选择多段线在等分点上布置种子的块图素", Btn2)
+    End Sub
+    Private Sub Btn3_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn3.MouseHover
+        ToolTip1.Show("在连接种子块图素的多段线末端标注种子信息", Btn3)
+    End Sub
+    Private Sub Btn4_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn4.MouseHover
+        ToolTip1.Show("选择的填充区域或者填充的闭合边界进行苗区标注", Btn4)
+    End Sub
+    Private Sub Btn5_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn5.MouseHover
+        ToolTip1.Show("需要执行苗区标注后，方可使用苗量统计", Btn5)
+    End Sub
+
+    '功能按钮
+    Private Sub Btn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn1.Click
+        Fun_Index = 1 : Me.Close()
+    End Sub
+    Private Sub Btn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn2.Click
+        Fun_Index = 2 : Me.Close()
+    End Sub
+    Private Sub Btn3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn3.Click
+        Fun_Index = 3 : Me.Close()
+    End Sub
+    Private Sub Btn4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn4.Click
+        Fun_Index = 4 : Me.Close()
+    End Sub
+    Private Sub Btn5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn5.Click
+        Fun_Index = 5 : Me.Close()
+    End Sub
+
+    '最小化窗体
+    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
+        Me.WindowState = FormWindowState.Minimized
+    End Sub
+    Private Sub PictureBox1_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseHover
+        PictureBox1.Image = My.Resources.small_hov
+    End Sub
+    Private Sub PictureBox1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseLeave
+        PictureBox1.Image = My.Resources.small
+    End Sub
+
+    '社会化分享
+    Private Sub LinkPL_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+        System.Diagnostics.Process.Start(urlPL)
+    End Sub
+
+
+    '底部导航栏
+    Private Sub LinkLabel1_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.MouseHover
+        LinkLabel1.Image = My.Resources.icon01_hov
+    End Sub
+    Private Sub LinkLabel1_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.MouseLeave
+        LinkLabel1.Image = My.Resources.icon01
+    End Sub
+    Private Sub LinkLabel2_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel2.MouseHover
+        LinkLabel2.Image = My.Resources.icon02_hov
+    End Sub
+    Private Sub LinkLabel2_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel2.MouseLeave
+        LinkLabel2.Image = My.Resources.icon02
+    End Sub
+    Private Sub LinkLabel3_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel3.MouseHover
+        LinkLabel3.Image = My.Resources.icon03_hov
+    End Sub
+    Private Sub LinkLabel3_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel3.MouseLeave
+        LinkLabel3.Image = My.Resources.icon03
+    End Sub
+    Private Sub LinkLabel4_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel4.MouseHover
+        LinkLabel4.Image = My.Resources.icon04_hov
+    End Sub
+    Private Sub LinkLabel4_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel4.MouseLeave
+        LinkLabel4.Image = My.Resources.icon04
+    End Sub
+    Private Sub LinkLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.Click
+        System.Diagnostics.Process.Start(urlPL)
+    End Sub
+    Private Sub LinkLabel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel2.Click
+        System.Diagnostics.Process.Start(urlSX)
+    End Sub
+    Private Sub LinkLabel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel3.Click
+        System.Diagnostics.Process.Start(urlJL)
+    End Sub
+    Private Sub LinkLabel4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel4.Click
+        System.Diagnostics.Process.Start(urlYQ)
+    End Sub
+    Private Sub PictureBox5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox5.Click
+        System.Diagnostics.Process.Start(urlSina)
+    End Sub
+
+    Private Sub PictureBox6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox6.Click
+        System.Diagnostics.Process.Start(urlQQ)
+    End Sub
+
+    '动态链接跳用户手册
+    Private Sub LinkLabel6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel6.Click
+        Try
+            Dim str As String = System.Reflection.Assembly.GetExecutingAssembly().Location
+            str = System.IO.Path.GetDirectoryName(str)
+            System.Diagnostics.Process.Start(str + "\园林设计工具用户手册V2.1.1.pdf")        '打开说明文件的内容
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    '潜入事件
+    Private Sub LinkLabel6_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel6.MouseLeave
+        LinkLabel6.Image = My.Resources.question
+    End Sub
+    Private Sub LinkLabel6_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel6.MouseHover
+        LinkLabel6.Image = My.Resources.question_hov
+    End Sub
+
+    '版本升级检查
+    Private Sub CheckForUpdate()
+        Dim localPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+        Dim versionFilename As String = "BRAVETIXVersion.xml"
+        Dim updateProgramName As String = "\BRAVETIXAutoUpdate.exe"
+        Dim titleInfo As String = "更新"
+        Dim contentInfo As String = "当前程序已经有新版本，更新前请将当前窗口中的文件进行保存。点击确定进行更新？"
+        Garden_BRAVETIX.CheckVersionFunc.CheckVersionForAppRoleUpdate(localPath, versionFilename, updateProgramName, titleInfo, contentInfo)
+    End Sub
+
+    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        RemoveHandler AppRole.UC_Set.UpdateEvent, AddressOf CheckForUpdate
+    End Sub
+
+    '右上角设置
+    Private Sub UC_Set1_Load_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UC_Set1.Load
+        AppRole.UC_Set.IsSale = True
+        AppRole.UC_Set.Pid = pid
+        AppRole.UC_Set.Logname = logname
+        AppRole.UC_Set.Password = pwd
+        AddHandler AppRole.UC_Set.UpdateEvent, AddressOf CheckForUpdate  ' 添加版本更新响应
+
+        Dim localPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+        AppRole.UC_Set.Pname = "园林设计工具"
+        AppRole.UC_Set.Version = "版本：2.1.1.20120409_Release"
+        AppRole.UC_Set.ImgPath = localPath + "\shuzhong.gif"
+    End Sub
+
+End Class
