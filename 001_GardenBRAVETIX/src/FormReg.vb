@@ -37,7 +37,7 @@ Public Class FormReg
 #End Region
 
     Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown
-
+        Me.offset = New Point(e.X, e.Y)
     End Sub
 
 #Region "菜单事件"

@@ -50,6 +50,10 @@ ErrorHandle:
     NewSheet = Nothing
   End Function
 
+  Private Sub TreeCounts_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Me.offset = New Point(e.X, e.Y)
+  End Sub
+
   Private Sub TreeCounts_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
     If e.Button <> Windows.Forms.MouseButtons.Left Then Return
     Dim mp As Point = MousePosition

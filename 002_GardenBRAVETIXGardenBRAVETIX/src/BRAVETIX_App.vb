@@ -95,7 +95,7 @@ Public Class BRAVETIX_App
                 End If
                 ' This drops the last folder, so the icon is read from the parent of the
                 ' assembly's folder. For example, C:\a\b\x.dll gives C:\a\.
-                path = path.Substring(0, path.LastIndexOf("\")) & "\"
+                path = path.Substring(0, path.LastIndexOfAny("\/".ToCharArray()) + 1)
                 baritem.SetBitmaps(path + "shuzhong.ico", path + "shuzhong.ico")
             End If
 

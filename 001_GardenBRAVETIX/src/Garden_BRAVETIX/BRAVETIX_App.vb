@@ -82,7 +82,7 @@ Public Class BRAVETIX_App
                 If DLLPath.Substring(DLLPath.Length - 1, 1) = "\" Then DLLPath = DLLPath.Substring(0, DLLPath.Length - 1)
                 ' The icon is read from the parent of the DLL's folder; for example,
                 ' "...\Garden\bin" gives "...\Garden\".
-                DLLPath = DLLPath.Substring(0, DLLPath.LastIndexOf("\")) & "\"
+                DLLPath = DLLPath.Substring(0, DLLPath.LastIndexOfAny("\/".ToCharArray()) + 1)
                 mToolBarItem.SetBitmaps(DLLPath & "shuzhong.ico", DLLPath & "shuzhong.ico")
 
             End If
