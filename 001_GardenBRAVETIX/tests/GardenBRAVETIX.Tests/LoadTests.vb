@@ -4,6 +4,7 @@ Imports Autodesk.AutoCAD.Interop.Common
 Imports Garden_BRAVETIX.Garden_BRAVETIX
 Imports Xunit
 
+''' <summary>Both parts' loaders are Garden_BRAVETIX.Garden_BRAVETIX.BRAVETIX_App: each part's tests compile this file against their own.</summary>
 Public Class LoadTests
     <Fact>
     Public Sub LoadAddsMenuAndToolbarOnce()
