@@ -49,11 +49,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Return Target Is Nothing
             End Get
         End Property
-        Public ReadOnly Property Handle() As Handle
-            Get
-                Return Target.Handle
-            End Get
-        End Property
     End Structure
 
     Public MustInherit Class DBObject
@@ -430,7 +425,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Private ReadOnly Styles As New TextStyleTable
         Public ReadOnly TransactionManager As New TransactionManager
 
-        ''' <summary>BuildDefaultDrawing adds model space, paper space and the Standard text style.</summary>
+        ''' <summary>Model space is always there; BuildDefaultDrawing adds paper space and the Standard text style.</summary>
         Public Sub New(ByVal BuildDefaultDrawing As Boolean, ByVal NoDocument As Boolean)
             Add(Blocks) : Add(Styles)
             AddBlock(BlockTableRecord.ModelSpace)

@@ -97,12 +97,11 @@ Namespace Autodesk.AutoCAD.Interop
 
     Public Class AcadToolbarItem
         Public ReadOnly Name As String
-        Public ReadOnly HelpString As String
         Public ReadOnly Macro As String
         Private SmallIcon As String
         Private LargeIcon As String
-        Friend Sub New(ByVal Name As String, ByVal HelpString As String, ByVal Macro As String)
-            Me.Name = Name : Me.HelpString = HelpString : Me.Macro = Macro
+        Friend Sub New(ByVal Name As String, ByVal Macro As String)
+            Me.Name = Name : Me.Macro = Macro
         End Sub
         Public Sub SetBitmaps(ByVal SmallIconName As String, ByVal LargeIconName As String)
             SmallIcon = SmallIconName : LargeIcon = LargeIconName
@@ -134,7 +133,7 @@ Namespace Autodesk.AutoCAD.Interop
             mDockStatus = Side
         End Sub
         Public Function AddToolbarButton(ByVal Index As Object, ByVal Name As String, ByVal HelpString As String, ByVal Macro As String, Optional ByVal FlyoutButton As Object = Nothing) As AcadToolbarItem Implements IAcadToolbar.AddToolbarButton
-            Dim button As New AcadToolbarItem(Name, HelpString, Macro)
+            Dim button As New AcadToolbarItem(Name, Macro)
             Buttons.Insert(Math.Min(CInt(Index), Buttons.Count), button)
             Return button
         End Function

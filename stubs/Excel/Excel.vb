@@ -46,11 +46,7 @@ Public Class Worksheet
     Private ReadOnly Values As New SortedDictionary(Of Integer, SortedDictionary(Of Integer, Object))
 
     ''' <summary>Rows and columns are numbered from 1.</summary>
-    Public Property Cells(ByVal Row As Integer, ByVal Column As Integer) As Object
-        Get
-            If Values.ContainsKey(Row) AndAlso Values(Row).ContainsKey(Column) Then Return Values(Row)(Column)
-            Return Nothing
-        End Get
+    Public WriteOnly Property Cells(ByVal Row As Integer, ByVal Column As Integer) As Object
         Set(ByVal value As Object)
             If Not Values.ContainsKey(Row) Then Values(Row) = New SortedDictionary(Of Integer, Object)
             Values(Row)(Column) = value
