@@ -30,7 +30,8 @@ Public Class Form1
         End If
     End Sub
     Private Sub Form1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown
-        Me.offset = New Point(e.X, e.Y)
+        ' The offset is taken from the form, whether the label or the form was pressed.
+        Me.offset = New Point(MousePosition.X - Me.Left, MousePosition.Y - Me.Top)
     End Sub
     '关闭窗体
     Private Sub LinkLabel7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel7.Click
@@ -146,7 +147,7 @@ Public Class Form1
             str = System.IO.Path.GetDirectoryName(str)
             System.Diagnostics.Process.Start(str + "\园林设计工具用户手册V2.1.1.pdf")        '打开说明文件的内容
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "提示")
         End Try
     End Sub
     '潜入事件

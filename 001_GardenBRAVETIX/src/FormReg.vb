@@ -37,7 +37,8 @@ Public Class FormReg
 #End Region
 
     Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown
-        Me.offset = New Point(e.X, e.Y)
+        ' The offset is taken from the form, whether the label or the form was pressed.
+        Me.offset = New Point(MousePosition.X - Me.Left, MousePosition.Y - Me.Top)
     End Sub
 
 #Region "菜单事件"
@@ -136,7 +137,7 @@ Public Class FormReg
             path = IO.Path.GetDirectoryName(path)
             Diagnostics.Process.Start(path & "\园林设计工具用户手册V2.1.1.pdf")
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "提示")
         End Try
     End Sub
 

@@ -92,6 +92,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Protected Sub New(ByVal RxName As String)
             MyBase.New(RxName)
         End Sub
+        Public Sub [Erase]()
+            Database.EraseEntity(Me)
+        End Sub
     End Class
 
     Friend Module Shapes
@@ -237,11 +240,39 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Property
     End Class
 
+    <Flags>
+    Public Enum HatchLoopTypes
+        [Default] = 0
+        External = 1
+        Polyline = 2
+        Outermost = 16
+    End Enum
+
+    Public Class BulgeVertex
+        Public ReadOnly Vertex As Point2d
+        Public ReadOnly Bulge As Double
+        Public Sub New(ByVal Vertex As Point2d, ByVal Bulge As Double)
+            Me.Vertex = Vertex : Me.Bulge = Bulge
+        End Sub
+    End Class
+
+    ''' <summary>A boundary loop: its curves, or for a polyline loop its vertices. A loop given by curves alone is an outer one.</summary>
     Public Class HatchLoop
+        Public ReadOnly LoopType As HatchLoopTypes
         Public ReadOnly Curves As New List(Of Curve2d)
+        Public ReadOnly Polyline As New List(Of BulgeVertex)
         Public Sub New(ByVal ParamArray Curves As Curve2d())
+            Me.New(HatchLoopTypes.External, Curves)
+        End Sub
+        Public Sub New(ByVal LoopType As HatchLoopTypes, ByVal ParamArray Curves As Curve2d())
+            Me.LoopType = LoopType
             Me.Curves.AddRange(Curves)
         End Sub
+        Public ReadOnly Property IsPolyline() As Boolean
+            Get
+                Return (LoopType And HatchLoopTypes.Polyline) <> 0
+            End Get
+        End Property
     End Class
 
     Public Class Hatch

@@ -125,7 +125,9 @@ Namespace Garden_BRAVETIX
 
             ed = AcAp.DocumentManager.MdiActiveDocument.Editor
             Dim prePoint1 As PromptPointResult = ed.GetPoint(vbCrLf & "设定矩形左上角:")
+            If prePoint1.Status <> PromptStatus.OK Then Exit Sub
             Dim ppr As PromptPointResult = ed.GetCorner(vbCrLf & "设定矩形右下角:", prePoint1.Value)
+            If ppr.Status <> PromptStatus.OK Then Exit Sub
 
             Dim XCount As Integer
             Dim YCount As Integer
@@ -177,6 +179,7 @@ Namespace Garden_BRAVETIX
                 ' The chosen DWG is added as a block definition named after its file name without
                 ' extension. For example, "Pine.dwg" becomes block "Pine".
                 Dim InsertID As ObjectId = InterTreeRef(insertFilePath)
+                If InsertID.IsNull Then Exit Sub
                 For i = 0 To PerPointIndex.Count - 1
                     InsertTree(TreeInsertPoints(PerPointIndex(i)), InsertID, scale, Explode)
                 Next
@@ -248,7 +251,7 @@ Namespace Garden_BRAVETIX
                 Dim strCmd As String = "_measure " & HandleStr & vbCr & "block" & vbCr & BlockName & vbCr & "Yes" & vbCr & recWidth + vbCr
                 acApp.ActiveDocument.SendCommand(strCmd)
             Catch ex As Exception
-
+                AcAp.ShowAlertDialog(Err.Description)
             End Try
         End Sub
         Private Function GetBlockNameList() As List(Of String)
@@ -534,8 +537,11 @@ Namespace Garden_BRAVETIX
                             ' This temporary line shows the first leader segment while the third
                             ' point is picked, and it is deleted straight after.
                             tmpLine = acApp.ActiveDocument.ModelSpace.AddLine(LineStart, LineEnd)
-                            LeaderPoint = acApp.ActiveDocument.Utility.GetPoint(ptTmp1, vbCrLf & "多段线下一点:")
-                            tmpLine.Delete()
+                            Try
+                                LeaderPoint = acApp.ActiveDocument.Utility.GetPoint(ptTmp1, vbCrLf & "多段线下一点:")
+                            Finally
+                                tmpLine.Delete()
+                            End Try
                             Dim plPtsList As List(Of Double) = New List(Of Double)
                             plPtsList.Add(LineStart(0))
                             plPtsList.Add(LineStart(1))
@@ -592,8 +598,9 @@ Namespace Garden_BRAVETIX
             End Try
         End Sub
         ''' <summary>
-        ''' Each hatch loop is approximated by a closed polyline through 100 sample points per
-        ''' curve, and the loop areas are summed. Every loop is added, whatever its type.
+        ''' Each hatch loop is approximated by a closed polyline through its vertices, for a polyline
+        ''' loop, or through 100 sample points per curve. Outer loops are added and the others,
+        ''' islands and holes, are taken away.
         ''' </summary>
         Private Function GetHatchArea(ByVal pHatch As Hatch) As Double
             Try
@@ -606,19 +613,29 @@ Namespace Garden_BRAVETIX
                     tmpLoop = pHatch.GetLoopAt(j)
                     Dim tmpPolyline As Polyline = New Polyline()
                     Dim tmpInt As Integer
-                    For Each curve2d As Geometry.Curve2d In tmpLoop.Curves
-                        ' Vertices are appended after those of the previous curve. Shared
-                        ' endpoints repeat, which leaves the polygon area unchanged.
-                        tmpInt = tmpPolyline.NumberOfVertices
-                        Dim points As Geometry.Point2d() = curve2d.GetSamplePoints(100)
-                        Dim pt As Geometry.Point2d
-                        For Each pt In points
-                            tmpPolyline.AddVertexAt(tmpInt, pt, 0, 0, 0)
-                            tmpInt += 1
+                    If tmpLoop.IsPolyline Then
+                        For Each bv As BulgeVertex In tmpLoop.Polyline
+                            tmpPolyline.AddVertexAt(tmpPolyline.NumberOfVertices, bv.Vertex, bv.Bulge, 0, 0)
                         Next
-                    Next
+                    Else
+                        For Each curve2d As Geometry.Curve2d In tmpLoop.Curves
+                            ' Vertices are appended after those of the previous curve. Shared
+                            ' endpoints repeat, which leaves the polygon area unchanged.
+                            tmpInt = tmpPolyline.NumberOfVertices
+                            Dim points As Geometry.Point2d() = curve2d.GetSamplePoints(100)
+                            Dim pt As Geometry.Point2d
+                            For Each pt In points
+                                tmpPolyline.AddVertexAt(tmpInt, pt, 0, 0, 0)
+                                tmpInt += 1
+                            Next
+                        Next
+                    End If
                     tmpPolyline.Closed = True
-                    Area += tmpPolyline.Area
+                    If (tmpLoop.LoopType And (HatchLoopTypes.External Or HatchLoopTypes.Outermost)) <> 0 Then
+                        Area += tmpPolyline.Area
+                    Else
+                        Area -= tmpPolyline.Area
+                    End If
                     tmpPolyline.Dispose()
                 Next
                 Return Area
@@ -697,24 +714,23 @@ Namespace Garden_BRAVETIX
             Dim db As Database
             db = HostApplicationServices.WorkingDatabase
             Dim tID As ObjectId
+            Dim insertDB As Database = Nothing
             Try
 
 
-                Dim insertDB As Database
                 ' False means no default drawing contents are built, and True means the database
                 ' is not tied to a document. It is only read from and then inserted.
                 insertDB = New Database(False, True)
                 insertDB.ReadDwgFile(FileName, System.IO.FileShare.Read, True, Nothing)
-                ' The True argument keeps insertDB intact, so it is disposed separately on the
-                ' next line. On failure the alert shows and the default ObjectId is returned.
+                ' The True argument keeps insertDB intact, so it is disposed separately in
+                ' Finally. On failure the alert shows and the default ObjectId is returned.
                 tID = db.Insert(Path.GetFileNameWithoutExtension(FileName), insertDB, True)
-                insertDB.Dispose()
                 Return tID
 
             Catch ex As Exception
                 AcAp.ShowAlertDialog(Err.Description)
             Finally
-
+                If Not insertDB Is Nothing Then insertDB.Dispose()
             End Try
         End Function
         Private Sub InsertTree(ByVal InsertPoint As Point3d, ByVal id As ObjectId, ByVal BlockScale As Double, ByVal Explode As Boolean)
@@ -733,7 +749,11 @@ Namespace Garden_BRAVETIX
 
                 btr.AppendEntity(BlockReference)
                 trans.AddNewlyCreatedDBObject(BlockReference, True)
-                If Explode = True Then BlockReference.ExplodeToOwnerSpace()
+                ' The exploded entities take the place of the reference.
+                If Explode = True Then
+                    BlockReference.ExplodeToOwnerSpace()
+                    BlockReference.Erase()
+                End If
             Catch ex As Exception
                 AcAp.ShowAlertDialog(Err.Description)
             Finally

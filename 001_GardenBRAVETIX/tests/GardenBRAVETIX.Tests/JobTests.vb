@@ -5,11 +5,11 @@ Imports Garden_BRAVETIX
 Imports Xunit
 
 Public Class JobTests
-    Private Shared Function FillTreeInsert(ByVal File As String, ByVal Trees As String) As Windows
+    Private Shared Function FillTreeInsert(ByVal File As String, ByVal Trees As String, Optional ByVal Explode As Boolean = False) As Windows
         Return New Windows(Sub(form)
                                Dim dialog As TreeInsert = form
                                dialog.TextBox1.Text = File : dialog.TextBox2.Text = Trees : dialog.TextBox3.Text = "2"
-                               dialog.TextBox5.Text = "2" : dialog.TextBox6.Text = "2"
+                               dialog.TextBox5.Text = "2" : dialog.TextBox6.Text = "2" : dialog.CheckBox1.Checked = Explode
                                Click(dialog, "确定")
                            End Sub)
     End Function
@@ -35,6 +35,16 @@ Public Class JobTests
             Next
         End Using
         Assert.Equal(4, centres.Count)
+
+        ' Exploded, each tree leaves the block's entities and no reference.
+        Dim oak As Database = NewDrawing()
+        Add(New Circle(New Point3d(0, 0, 0), 1))
+        NewDrawing().Insert("Pine", oak, True)
+        Using FillTreeInsert(pine, "4", True)
+            Cad.Run("randomtrees", "0,0" & vbLf & "10,6" & vbLf)
+        End Using
+        Assert.Empty(ModelSpace(Of BlockReference)())
+        Assert.Equal(4, ModelSpace(Of Circle)().Count)
     End Sub
 
     <Fact>
@@ -156,6 +166,10 @@ Public Class JobTests
         Dim lawn As New Hatch(New HatchLoop(New LineSegment2d(New Point2d(0, 0), New Point2d(4, 0)), New LineSegment2d(New Point2d(4, 0), New Point2d(4, 4)),
                                             New LineSegment2d(New Point2d(4, 4), New Point2d(0, 4)), New LineSegment2d(New Point2d(0, 4), New Point2d(0, 0))))
         Dim grass As String = Add(lawn)
+        ' A 10 x 10 polyline loop around a 4 x 4 island: 84.
+        Dim border As New HatchLoop(HatchLoopTypes.External Or HatchLoopTypes.Polyline)
+        border.Polyline.AddRange({New BulgeVertex(New Point2d(0, 0), 0), New BulgeVertex(New Point2d(10, 0), 0), New BulgeVertex(New Point2d(10, 10), 0), New BulgeVertex(New Point2d(0, 10), 0)})
+        Dim bed As String = Add(New Hatch(border, New HatchLoop(HatchLoopTypes.Default, lawn.GetLoopAt(0).Curves.ToArray())))
         Using FillHatchCount("Pine", "2", True, False)
             Cad.Run("MarkTreeHatch", field & vbLf & "3,3" & vbLf)
         End Using
@@ -164,10 +178,11 @@ Public Class JobTests
         End Using
         Using FillHatchCount("Grass", "2", True, False)
             Cad.Run("MarkTreeHatch", grass & vbLf & "1,1" & vbLf)
+            Cad.Run("MarkTreeHatch", bed & vbLf & "1,1" & vbLf)
         End Using
 
         Dim labels As List(Of DBText) = ModelSpace(Of DBText)()
-        Assert.Equal({"Pine(12)", "3株/m²", "Oak(13m²)", "3株/m²", "Grass(4)", "3株/m²"}, labels.Select(Function(t) t.TextString))
+        Assert.Equal({"Pine(12)", "3株/m²", "Oak(13m²)", "3株/m²", "Grass(4)", "3株/m²", "Grass(21)", "3株/m²"}, labels.Select(Function(t) t.TextString))
         Assert.Equal(New Point3d(3, 3, 0), labels(0).AlignmentPoint)
         Assert.Equal(TextHorizontalMode.TextLeft, labels(0).HorizontalMode)
         Assert.Equal(TextVerticalMode.TextTop, labels(1).VerticalMode)
