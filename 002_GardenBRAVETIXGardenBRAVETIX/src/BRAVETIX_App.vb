@@ -82,7 +82,7 @@ Public Class BRAVETIX_App
                 End If
             Next
             If Not find Then
-                baritem = CType(bar, IAcadToolbar).AddToolbarButton( _
+                baritem = bar.AddToolbarButton( _
                                                     3, "园林设计工具", "园林设计工具", _
                                                     b, System.Reflection.Missing.Value)
                 Dim path As String

@@ -111,12 +111,8 @@ Namespace Autodesk.AutoCAD.Interop
         End Sub
     End Class
 
-    Public Interface IAcadToolbar
-        Function AddToolbarButton(ByVal Index As Object, ByVal Name As String, ByVal HelpString As String, ByVal Macro As String, Optional ByVal FlyoutButton As Object = Nothing) As AcadToolbarItem
-    End Interface
-
     Public Class AcadToolbar
-        Implements IAcadToolbar, IEnumerable
+        Implements IEnumerable
         Public ReadOnly Name As String
         Public Visible As Boolean
         Private mDockStatus As AcToolbarDockStatus = AcToolbarDockStatus.acToolbarFloating
@@ -132,7 +128,7 @@ Namespace Autodesk.AutoCAD.Interop
         Public Sub Dock(ByVal Side As AcToolbarDockStatus)
             mDockStatus = Side
         End Sub
-        Public Function AddToolbarButton(ByVal Index As Object, ByVal Name As String, ByVal HelpString As String, ByVal Macro As String, Optional ByVal FlyoutButton As Object = Nothing) As AcadToolbarItem Implements IAcadToolbar.AddToolbarButton
+        Public Function AddToolbarButton(ByVal Index As Object, ByVal Name As String, ByVal HelpString As String, ByVal Macro As String, Optional ByVal FlyoutButton As Object = Nothing) As AcadToolbarItem
             Dim button As New AcadToolbarItem(Name, Macro)
             Buttons.Insert(Math.Min(CInt(Index), Buttons.Count), button)
             Return button
