@@ -654,7 +654,6 @@ Namespace Garden_BRAVETIX
             btr = trans.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
             Try
                 Dim index As Integer
-                Dim polyId As ObjectId
                 Dim poly As Polyline = New Polyline
                 index = 0
                 Dim i As Integer
@@ -664,7 +663,7 @@ Namespace Garden_BRAVETIX
                     poly.AddVertexAt(index, New Geometry.Point2d(points(i), points(i + 1)), 0, 0, 0)
                     index += 1
                 Next
-                polyId = btr.AppendEntity(poly)
+                btr.AppendEntity(poly)
                 trans.AddNewlyCreatedDBObject(poly, True)
                 trans.Commit()
                 Return poly
@@ -798,7 +797,6 @@ Namespace Garden_BRAVETIX
             btr = trans.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
 
             Dim index As Integer
-            Dim polyId As ObjectId
             Dim poly As Polyline = New Polyline
             index = 0
             poly.AddVertexAt(index, New Geometry.Point2d(LeftX, LeftY), 0, 0, 0)
@@ -809,7 +807,7 @@ Namespace Garden_BRAVETIX
             index += 1
             poly.AddVertexAt(index, New Geometry.Point2d(LeftX, RightY), 0, 0, 0)
             poly.Closed = True
-            polyId = btr.AppendEntity(poly)
+            btr.AppendEntity(poly)
             trans.AddNewlyCreatedDBObject(poly, True)
             AddNewRec = poly
             poly.Dispose()
@@ -962,7 +960,6 @@ Over:
                 tst = trans.GetObject(HostApplicationServices.WorkingDatabase.TextStyleTableId, OpenMode.ForRead, False)
                 If Not tst Is Nothing Then
                     For Each tid As ObjectId In tst
-                        Dim tmpRecord1 As DBObject = trans.GetObject(tid, OpenMode.ForRead)
                         Dim tmpRecord As TextStyleTableRecord = trans.GetObject(tid, OpenMode.ForRead)
                         If Not tmpRecord Is Nothing Then
                             GetTextStyleList.Add(tmpRecord.ObjectId)
@@ -1024,7 +1021,6 @@ Over:
             If Not tst Is Nothing Then
 
                 For Each tid As ObjectId In tst
-                    Dim tmpRecord1 As DBObject = trans.GetObject(tid, OpenMode.ForRead)
                     Dim tmpRecord As TextStyleTableRecord = trans.GetObject(tid, OpenMode.ForRead)
                     If Not tmpRecord Is Nothing Then
                         If LCase(tmpRecord.Name) = LCase(StyleName) Then
