@@ -369,10 +369,10 @@ Namespace Garden_BRAVETIX
                     ' assigned below.
                     Dim TreeInfo As TreeCountInfo = Nothing
                     Dim PolyForm As PolyCount = New PolyCount()
-                    Dim PLID As List(Of ObjectId) = GetTextStyleList()
+                    Dim StyleIDs As List(Of ObjectId) = GetTextStyleList()
                     Dim i As Integer
-                    For i = 0 To PLID.Count - 1
-                        PolyForm.ComboBox1.Items.Add(GetTextStyleName(PLID(i)))
+                    For i = 0 To StyleIDs.Count - 1
+                        PolyForm.ComboBox1.Items.Add(GetTextStyleName(StyleIDs(i)))
                     Next
                     ' This needs at least one text style in the drawing, or setting index 0
                     ' throws.
@@ -380,24 +380,24 @@ Namespace Garden_BRAVETIX
                     Dim acApp As Interop.AcadApplication
                     acApp = AcAp.AcadApplication
                     Dim PointZero(2) As Double
-                    Dim yDir(2) As Double
+                    Dim xDir(2) As Double
                     PointZero(0) = 0
                     PointZero(1) = 0
                     PointZero(2) = 0
                     ' UCSXDIR is the current UCS X axis in world coordinates. Its angle, converted
                     ' from radians to degrees, becomes the default text angle. Example: a UCS
                     ' rotated by a quarter turn gives π/2 / 0.0174533 ≈ 90.00.
-                    yDir = acApp.ActiveDocument.GetVariable("UCSXDIR")
+                    xDir = acApp.ActiveDocument.GetVariable("UCSXDIR")
                     Dim ang As Double
-                    ang = acApp.ActiveDocument.Utility.AngleFromXAxis(PointZero, yDir)
+                    ang = acApp.ActiveDocument.Utility.AngleFromXAxis(PointZero, xDir)
                     ang = ang / 0.0174533
                     PolyForm.TextBox3.Text = Format(ang, "0.00")
                     AcAp.ShowModalDialog(PolyForm)
                     If PolyForm.CanRun = True Then
                         TreeInfo.TreeName = PolyForm.TextBox1.Text
-                        ' PLID and the combo box items are filled in the same order, so the
+                        ' StyleIDs and the combo box items are filled in the same order, so the
                         ' selected index maps straight to a style id.
-                        TreeInfo.StyleID = PLID(PolyForm.ComboBox1.SelectedIndex)
+                        TreeInfo.StyleID = StyleIDs(PolyForm.ComboBox1.SelectedIndex)
                         TreeInfo.TextHeight = Double.Parse(PolyForm.TextBox2.Text) * 3.5
                         TreeInfo.OffSet = PolyForm.NumericUpDown1.Value
                         TreeInfo.TextAngle = Double.Parse(PolyForm.TextBox3.Text)
@@ -477,28 +477,28 @@ Namespace Garden_BRAVETIX
                     End If
                     Dim TreeInfo As TreeCountInfo = Nothing
                     Dim HatchForm As HatchCount = New HatchCount()
-                    Dim PLID As List(Of ObjectId) = GetTextStyleList()
+                    Dim StyleIDs As List(Of ObjectId) = GetTextStyleList()
                     Dim i As Integer
-                    For i = 0 To PLID.Count - 1
-                        HatchForm.ComboBox1.Items.Add(GetTextStyleName(PLID(i)))
+                    For i = 0 To StyleIDs.Count - 1
+                        HatchForm.ComboBox1.Items.Add(GetTextStyleName(StyleIDs(i)))
                     Next
                     HatchForm.ComboBox1.SelectedIndex = 0
 
                     acApp = AcAp.AcadApplication
                     Dim PointZero(2) As Double
-                    Dim yDir(2) As Double
+                    Dim xDir(2) As Double
                     PointZero(0) = 0
                     PointZero(1) = 0
                     PointZero(2) = 0
-                    yDir = acApp.ActiveDocument.GetVariable("UCSXDIR")
+                    xDir = acApp.ActiveDocument.GetVariable("UCSXDIR")
                     Dim ang As Double
-                    ang = acApp.ActiveDocument.Utility.AngleFromXAxis(PointZero, yDir)
+                    ang = acApp.ActiveDocument.Utility.AngleFromXAxis(PointZero, xDir)
                     ang = ang / 0.0174533
                     HatchForm.TextBox5.Text = Format(ang, "0.00")
                     AcAp.ShowModalDialog(HatchForm)
                     If HatchForm.CanRun = True Then
                         TreeInfo.TreeName = HatchForm.TextBox1.Text
-                        TreeInfo.StyleID = PLID(HatchForm.ComboBox1.SelectedIndex)
+                        TreeInfo.StyleID = StyleIDs(HatchForm.ComboBox1.SelectedIndex)
                         TreeInfo.TextHeight = Double.Parse(HatchForm.TextBox2.Text) * 3.5
                         TreeInfo.HatchPerWidth = Double.Parse(HatchForm.TextBox3.Text)
                         TreeInfo.HatchPerHeight = Double.Parse(HatchForm.TextBox4.Text)
@@ -561,20 +561,20 @@ Namespace Garden_BRAVETIX
                                     ' When the UCS X axis points toward negative world X, the
                                     ' alignment is mirrored so the label still sits on the outer
                                     ' side of the leader end.
-                                    If yDir(0) > 0 Then
+                                    If xDir(0) > 0 Then
                                         align = TextHorizontalMode.TextRight
                                     Else
                                         align = TextHorizontalMode.TextLeft
                                     End If
                                 Else
-                                    If yDir(0) > 0 Then
+                                    If xDir(0) > 0 Then
                                         align = TextHorizontalMode.TextLeft
                                     Else
                                         align = TextHorizontalMode.TextRight
                                     End If
                                 End If
                             Else
-                                If yDir(0) > 0 Then
+                                If xDir(0) > 0 Then
                                     align = TextHorizontalMode.TextLeft
                                 Else
                                     align = TextHorizontalMode.TextRight
