@@ -14,7 +14,7 @@ Public Class FormReg
     Dim urlJL As String = "http://chatserver.comm100.cn/ChatWindow.aspx?siteId=YOUR_SITE_ID&planId=YOUR_PLAN_ID&partnerId=-1&visitType=1&byHref=1"
     Dim urlSina As String = "http://weibo.com/examplevendor"
     Dim urlQQ As String = "http://t.qq.com/examplevendor"
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormReg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Width = Me.BackgroundImage.Width
         Me.Height = Me.BackgroundImage.Height
 
@@ -29,14 +29,14 @@ Public Class FormReg
 
 #End Region
 #Region "鼠标移动"
-    Private Sub Form1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, Label1.MouseMove
+    Private Sub FormReg_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, Label1.MouseMove
         If e.Button = MouseButtons.Left Then
             Location = New Point(MousePosition.X - offset.X, MousePosition.Y - offset.Y)
         End If
     End Sub
 #End Region
 
-    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown
+    Private Sub FormReg_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, Label1.MouseDown
         ' The offset is taken from the form, whether the label or the form was pressed.
         Me.offset = New Point(MousePosition.X - Me.Left, MousePosition.Y - Me.Top)
     End Sub
