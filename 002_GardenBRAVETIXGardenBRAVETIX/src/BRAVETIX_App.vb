@@ -44,12 +44,12 @@ Public Class BRAVETIX_App
                     Exit For
                 End If
             Next
-            Dim b As String
+            Dim macro As String
             ' Chr(3) twice is Ctrl+C twice, which cancels any running command. The trailing space
             ' acts as Enter to run _shuzhong.
-            b = Chr(3) & Chr(3) & "_shuzhong "
+            macro = Chr(3) & Chr(3) & "_shuzhong "
             If Not find Then
-                item = _menu.AddMenuItem(1, "园林设计工具(&G)", b)
+                item = _menu.AddMenuItem(1, "园林设计工具(&G)", macro)
             End If
 
             If Not _menu.OnMenuBar Then
@@ -84,7 +84,7 @@ Public Class BRAVETIX_App
             If Not find Then
                 baritem = bar.AddToolbarButton( _
                                                     3, "园林设计工具", "园林设计工具", _
-                                                    b, System.Reflection.Missing.Value)
+                                                    macro, System.Reflection.Missing.Value)
                 Dim path As String
                 path = System.Reflection.Assembly.GetExecutingAssembly.Location
                 path = System.IO.Path.GetDirectoryName(path)
